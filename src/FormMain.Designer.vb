@@ -370,6 +370,7 @@ Partial Class FormMain
         Me.DataGridMemories.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.DataGridMemories.AllowUserToAddRows = False
         Me.DataGridMemories.BackgroundColor = System.Drawing.SystemColors.Window
         Me.DataGridMemories.ColumnHeadersHeight = 26
         Me.DataGridMemories.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColChannel, Me.ColFreq, Me.ColTexts, Me.ColComments})

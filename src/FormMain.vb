@@ -1030,6 +1030,9 @@ Public Class FormMain
         'LIMPA o GridView
         Dim rr As Integer
 
+        ' Ends the open edit first, so its stale text cannot be committed over the new values.
+        DataGridMemories.EndEdit()
+
         ' The bound 998 matches the 999 rows created in SetaDataGrid.
         rr = 0
 
