@@ -8,7 +8,7 @@ Public Class StartTests
         Assert.Equal("145.5000", GridText(f, 0, 1))
         Assert.Equal("B", GridText(f, 1, 2))
         Assert.Equal("", GridText(f, 2, 0))
-        f.CMExit.PerformClick()
+        Quit(f, True)
         Assert.Equal(2, NorneTo.My.Settings.ListaDeMemorias.Count)
     End Sub
 
