@@ -68,7 +68,7 @@ Public Class FrmProg
     Private Const ASK_FMIN_FMAX_N_BYTES As Integer = 4
 
     'Serial Port
-    Private NomePortaSerial As String = "COM1"
+    Private NomePortaSerial As String = My.Settings.NomePortaSerial
     Private FlgErroSerial As Boolean = False
 
     'Form Load

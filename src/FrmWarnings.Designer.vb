@@ -85,7 +85,6 @@ Partial Class FrmWarnings
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.CmdGoBack
         Me.ClientSize = New System.Drawing.Size(502, 279)
-        Me.ControlBox = False
         Me.Controls.Add(Me.LblTitulo)
         Me.Controls.Add(Me.LstFreqs)
         Me.Controls.Add(Me.CmdIgnoreAndWrite)
