@@ -95,7 +95,7 @@ Public Class FormMain
         Application.EnableVisualStyles()
 
         CmdSettings.Visible = My.Settings.ButtonOptionsVisible
-        SeparatorSettings.Visible = CmdSettings.Visible
+        SeparatorSettings.Visible = CmdSettings.Available
 
         ' The form is hidden while the about box serves as a splash. Update paints the splash now,
         ' because the message loop does not run until Load returns.
@@ -2004,10 +2004,10 @@ Public Class FormMain
         ' restarts.
         If sbMySettings.FlgDoSomething Then
 
-            CmdSettings.Visible = Not CmdSettings.Visible
-            SeparatorSettings.Visible = CmdSettings.Visible
+            CmdSettings.Visible = Not CmdSettings.Available
+            SeparatorSettings.Visible = CmdSettings.Available
 
-            My.Settings.ButtonOptionsVisible = CmdSettings.Visible
+            My.Settings.ButtonOptionsVisible = CmdSettings.Available
             My.Settings.Save()
 
         End If

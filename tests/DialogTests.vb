@@ -41,7 +41,7 @@ Public Class DialogTests
     <Fact>
     Sub AboutSequenceTogglesOptionsAndIsRemembered()
         NorneTo.My.Settings.ButtonOptionsVisible = False
-        NorneTo.My.Settings.MeuSize = New Size(1250, 600)
+        NorneTo.My.Settings.MeuSize = New Size(600, 400)
         Dim f = StartMain()
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(x) TypeOf x Is NorneTo.FrmAbout)
         Dim labels As String() = Nothing
@@ -58,7 +58,7 @@ Public Class DialogTests
         about(False)
         Assert.False(NorneTo.My.Settings.ButtonOptionsVisible)
         about(True)
-        Assert.True(f.CmdSettings.Visible)
+        Assert.True(f.CmdSettings.Available)
         Assert.True(NorneTo.My.Settings.ButtonOptionsVisible)
         Assert.Equal({"NorneTo", "R-5000 Receiver Programming Interface", "Version: 1.0.0.0"}, labels.Take(3))
         Assert.StartsWith("Copyright © 2019-", labels(3))
