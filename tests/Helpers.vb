@@ -8,8 +8,9 @@ Module Helpers
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
     ''' <summary>Captions of the dialogs that came with no answer waiting; they are closed.</summary>
     Public ReadOnly Unexpected As New List(Of String)
+    ''' <summary>Caption and message of every dialog shown, in order.</summary>
     Public ReadOnly Seen As New List(Of String)
-    Private Handled As New List(Of Form)
+    Private ReadOnly Handled As New List(Of Form)
     Private WithEvents Pump As Timer
 
     ''' <summary>Starts FormMain as My.Application does, with the given command line.</summary>
@@ -71,10 +72,6 @@ Module Helpers
 
     Function FindButton(c As Control, text As String) As Button
         Return All(c).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "").Trim() = text)
-    End Function
-
-    Function Find(Of T As Control)(c As Control) As T
-        Return All(c).OfType(Of T).First()
     End Function
 
     Private Iterator Function All(c As Control) As IEnumerable(Of Control)
