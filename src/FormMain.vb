@@ -97,8 +97,8 @@ Public Class FormMain
         CmdSettings.Visible = My.Settings.ButtonOptionsVisible
         SeparatorSettings.Visible = CmdSettings.Available
 
-        ' The form is hidden while the about box serves as a splash. Update paints the splash now,
-        ' because the message loop does not run until Load returns.
+        ' The form is hidden while the about box serves as a splash. Update and DoEvents paint the
+        ' splash now, because the message loop does not run until Load returns.
         Me.Opacity = 0
 
         Dim frmAb As New FrmAbout
@@ -106,6 +106,7 @@ Public Class FormMain
         frmAb.CmdFechar.Visible = False
         frmAb.Show()
         frmAb.Update() 'Faz o frmAb se redesenhar
+        Application.DoEvents()
 
         CmdTests.Visible = False
 
