@@ -622,6 +622,7 @@ Public Class FormMain
     Private Sub DataGridMemories_EditingControlShowing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridMemories.EditingControlShowing
 
         Dim tb As TextBox = DirectCast(e.Control, TextBox)
+        tb.MaxLength = DirectCast(DataGridMemories.CurrentCell.OwningColumn, DataGridViewTextBoxColumn).MaxInputLength
 
         AddHandler tb.KeyDown, AddressOf Celula_KeyDown
         'Filtra alguns Key Events

@@ -46,6 +46,12 @@ Public Class HotkeyTests
         Caret(f, 1, 3, "c", 1)
         Keystroke("alt+m")
         Assert.True(WaitFor(Function() GridText(f, 1, 3) = "c♂"))
+
+        Dim tb = Caret(f, 2, 2, "", 0)
+        Process.Start("xdotool", "type ABCDEFGHIJKLMNOPQRSTUVWXYZ").WaitForExit()
+        sent = Now
+        WaitFor(Function() Now > sent.AddSeconds(1))
+        Assert.Equal("ABCDEFGHIJKLMNOPQRSTU", tb.Text)
         Quit(f)
     End Sub
 
