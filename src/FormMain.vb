@@ -1287,14 +1287,15 @@ Public Class FormMain
     End Function
 
     ''' <summary>
-    ''' E.g. "C:\Data" becomes "C:\Data\", and a root such as "C:\" is unchanged.
+    ''' Appends the path separator: e.g. "C:\Data" becomes "C:\Data\", "/data" becomes "/data/", and a root
+    ''' such as "C:\" is unchanged.
     ''' </summary>
     Private Function DiretorioConsertado(ByVal DirIn As String) As String
 
         Dim dir As String = DirIn
 
-        If Not dir.EndsWith("\") Then
-            dir += "\"
+        If Not dir.EndsWith(Path.DirectorySeparatorChar) Then
+            dir += Path.DirectorySeparatorChar
         End If
 
         Return (dir)

@@ -44,7 +44,8 @@ Public Class FileTests
         Assert.Equal("430.1250", GridText(f, 1, 1))
 
         Dim saved = Path.Combine(Dir, "out.rx")
-        Answer(PickFile(saved))
+        ' A bare name is taken in the folder of the file just loaded.
+        Answer(PickFile("out.rx"))
         f.CMSave.PerformClick()
         Assert.Equal({Line("001", "145.5000", "A♂B", "first"), Line("004", "430.1250", "♀"), Line("005", "144.0000", "", "last")},
                      File.ReadAllLines(saved, Text.Encoding.UTF8))
