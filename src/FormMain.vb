@@ -1969,6 +1969,7 @@ Public Class FormMain
         DataGridMemories.EndEdit()
 
         Dim submain As New FrmMakeList
+        GridViewToListaDeMemorias()
         submain.ListaDeMemorias = ListaDeMemorias
         submain.ShowDialog()
 
