@@ -160,8 +160,8 @@ Public Class FrmMakeList
     'Get channel step
 
     Private Function GetPasso(ByVal s As String) As Integer
-        '"0.0","10.0","11.5","999.9"
-        If String.IsNullOrEmpty(s) Then
+        '"0.0","10.0","11.5","999.9"; "" and a lone "." give 0
+        If String.IsNullOrEmpty(s) OrElse s = "." Then
             Return 0
         Else
             ' The step is returned in tenths of kHz, and only the first decimal is kept: "12.5"

@@ -30,12 +30,14 @@ Public Class DialogTests
         Answer(Sub(d)
                    Dim m = DirectCast(d, NorneTo.FrmMakeList)
                    shown = {m.TxtFinic.Text, m.TxtNumCanais.Text, m.TxtStep.Text, m.ChkAddText.Checked.ToString}
+                   Fill(m, "145.0000", "10", ".", False)
+                   shown(2) &= "|" & m.TxtStep.Text
                    Fill(m, "999.0000", "999", "12.5", False)
                    m.CmdOK.PerformClick()
                    m.CmdCancel.PerformClick()
                End Sub, Press("OK"))
         f.CmdCreateChannels.PerformClick()
-        Assert.Equal({"145.0000", "10", "12.5", "True"}, shown)
+        Assert.Equal({"145.0000", "10", "12.5|0", "True"}, shown)
         Assert.StartsWith("Error: The Last Frequency: 1011.4750MHz will be greater", Seen(3))
         Assert.Equal("010", GridText(f, 9, 0))
         Quit(f)
