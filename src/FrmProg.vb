@@ -507,6 +507,10 @@ Public Class FrmProg
             S_Freq = temp(1).Trim
             S_Nome = temp(2).Trim
 
+            ' An empty or non-numeric channel or frequency stops the write: ChecaFreqsOutBand skips such
+            ' rows, but their count was already sent.
+            If Not IsNumeric(S_Canal) OrElse Not IsNumeric(S_Freq.Replace(".", "")) Then Return False
+
             SerialCanal = CInt(S_Canal)
             ' Removing the dot reverses ReadFromR5000's format: "148.0000" gives 1480000. This
             ' relies on exactly four digits after the dot.
@@ -695,7 +699,7 @@ Public Class FrmProg
         LblStatus.Update()
 
         If SerialPortFound() = True Then
-            LblStatus.Text = "R-5000 Receiver Connected to Port: " & My.Settings.NomePortaSerial & "."
+            LblStatus.Text = "R-5000 Receiver Connected to Port: " & NomePortaSerial & "."
             LblStatus.Update()
             Return True
         End If

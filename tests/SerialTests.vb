@@ -82,6 +82,16 @@ Public Class SerialTests
     End Sub
 
     <Fact>
+    Sub AFrequencyThatIsNoNumberStopsTheWriteWithAnError()
+        NorneTo.My.Settings.ListaDeMemorias = New ArrayList From {Line("001", "145.5000", "ok"), Line("002", "abc", "bad")}
+        Dim f = StartMain()
+        Answer(RunProg(True, Function(p) False), Press("OK"))
+        f.CmdWrite.PerformClick()
+        Assert.Equal("Error: Write to Memories Error!", Seen(1))
+        Quit(f)
+    End Sub
+
+    <Fact>
     Sub ReadingAnEmptyReceiverKeepsTheGrid()
         NorneTo.My.Settings.ListaDeMemorias = New ArrayList From {Line("001", "145.5000", "kept")}
         Dim f = StartMain()
