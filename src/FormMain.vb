@@ -409,6 +409,7 @@ Public Class FormMain
                 MyStr = "--" & StrDup(MY_TEXT_SIZE, "M") & "--"
                 MyLenX = grfx.MeasureString(MyStr, LblMyFontDoGrid.Font).Width
                 .Columns(2).Width = MyLenX
+                grfx.Dispose()
 
                 VSB = .Controls.OfType(Of VScrollBar)().SingleOrDefault
 
@@ -534,7 +535,7 @@ Public Class FormMain
 
     ''' <summary>
     ''' The list is packed at the top of the grid, so its count is the index of the first empty row.
-    ''' A full list of 999 moves to the last row, 998, instead. Editing then starts in that row's
+    ''' A list of 999 or more moves to the last row, 998, instead. Editing then starts in that row's
     ''' channel cell.
     ''' </summary>
     Private Sub GoToPrimeiraLinhaVazia()
@@ -543,7 +544,7 @@ Public Class FormMain
 
         rr = ListaDeMemorias.Count
 
-        If rr = NUM_CANAIS Then rr = 998
+        If rr >= NUM_CANAIS Then rr = 998
 
         SelecionaAndMostraLinha(rr)
         DataGridMemories.CurrentCell = DataGridMemories.Rows(rr).Cells(0)
@@ -623,6 +624,19 @@ Public Class FormMain
 
         Dim tb As TextBox = DirectCast(e.Control, TextBox)
         tb.MaxLength = DirectCast(DataGridMemories.CurrentCell.OwningColumn, DataGridViewTextBoxColumn).MaxInputLength
+
+        ' The grid reuses the same editing TextBox, so the handlers of the last edit are removed first.
+        RemoveHandler tb.KeyDown, AddressOf Celula_KeyDown
+        RemoveHandler tb.KeyPress, AddressOf Canal_KeyPress
+        RemoveHandler tb.KeyPress, AddressOf Freq_KeyPress
+        RemoveHandler tb.KeyPress, AddressOf Text_KeyPress
+        RemoveHandler tb.Leave, AddressOf Canal_Leave
+        RemoveHandler tb.Leave, AddressOf Freq_Leave
+        RemoveHandler tb.Leave, AddressOf Text_Leave
+        RemoveHandler tb.Leave, AddressOf Comment_Leave
+        RemoveHandler tb.KeyUp, AddressOf AtualizaMySelectionStart
+        RemoveHandler tb.MouseClick, AddressOf AtualizaMySelectionStart
+        RemoveHandler tb.MouseDoubleClick, AddressOf AtualizaMySelectionStart
 
         AddHandler tb.KeyDown, AddressOf Celula_KeyDown
         'Filtra alguns Key Events
@@ -729,8 +743,8 @@ Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' Allows only digits and backspace. The handler stays on the editing TextBox, which can be
-    ''' reused for other columns, so it acts only while the current cell is in column 0.
+    ''' Allows only digits and backspace. The handler stays on the editing TextBox until the next
+    ''' edit starts, maybe in another column, so it acts only while the current cell is in column 0.
     ''' Char.IsNumber also accepts non-ASCII numerals; Canal_Leave clears text that IsNumeric
     ''' rejects.
     ''' </summary>
@@ -1022,9 +1036,9 @@ Public Class FormMain
 
 
     ''' <summary>
-    ''' Clears all 999 rows, then fills them by list position, not by channel number. A line that
-    ''' does not split into exactly four tab-separated fields leaves its row blank. The next pass
-    ''' through GridViewToListaDeMemorias drops that row.
+    ''' Clears all 999 rows, then fills them by list position, not by channel number. Lines past
+    ''' the 999 rows are left out. A line that does not split into exactly four tab-separated fields
+    ''' leaves its row blank. The next pass through GridViewToListaDeMemorias drops that row.
     ''' </summary>
     Private Sub ListaDeMemoriasToGridView()
 
@@ -1057,7 +1071,7 @@ Public Class FormMain
             Dim sLinha As String
 
 
-            For iRowsCount = 0 To ListaDeMemorias.Count - 1
+            For iRowsCount = 0 To Math.Min(ListaDeMemorias.Count, DataGridMemories.Rows.Count) - 1
 
                 sLinha = ListaDeMemorias(iRowsCount).ToString
 
@@ -1177,6 +1191,7 @@ Public Class FormMain
             If File.Exists(arqIn) Then
 
                 ListaDeMemorias = FileToArrayList(arqIn)
+                If ListaDeMemorias Is Nothing Then GridViewToListaDeMemorias()
 
                 ' Three passes are needed here. The first puts the raw file lines into the grid.
                 ' The second rebuilds the list from the grid, dropping lines without a channel or
@@ -1226,10 +1241,11 @@ Public Class FormMain
 
             Dim arqInName As String = openFileDlg.FileName
             ListaDeMemorias = FileToArrayList(arqInName)
+            If ListaDeMemorias Is Nothing Then GridViewToListaDeMemorias()
 
             ' This is the same three-pass round trip as for a file given on the command line. A
-            ' file that could not be read arrives as Nothing, so the grid is left empty and the
-            ' rebuilt list is empty.
+            ' file that could not be read arrives as Nothing, so the list is rebuilt from the grid
+            ' and the grid keeps its rows.
             ListaDeMemoriasToGridView()
             GridViewToListaDeMemorias()
             ListaDeMemoriasToGridView()
@@ -1242,8 +1258,8 @@ Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' Returns every line as read, or Nothing when the file is missing or cannot be read; an empty
-    ''' file gives an empty list. FileShare.ReadWrite lets the file be read while another program
+    ''' Returns every line as read, or Nothing when the file is missing or cannot be read, after a
+    ''' read error is shown; an empty file gives an empty list. FileShare.ReadWrite lets the file be read while another program
     ''' has it open. Lines are validated later, in the grid round trip.
     ''' </summary>
     Private Function FileToArrayList(ByVal QualArquivo As String) As ArrayList
@@ -1272,6 +1288,7 @@ Public Class FormMain
 
             Catch exx As Exception
 
+                MsgBox("An error was Generated when Reading the Data File. " & vbCrLf & vbCrLf & exx.Message, 48 + 0, "Error")
                 Lista = Nothing
 
             End Try
@@ -1430,11 +1447,14 @@ Public Class FormMain
     ''' <summary>
     ''' Builds a single table. Heading rows span all four columns, then come the column titles, then
     ''' one row per memory. The widths 8:12:30:50 are relative, and the table fills the page width.
-    ''' Any failure, including a missing font file, is caught and shown in a message box.
+    ''' Any failure, including a missing font file, is caught and shown in a message box, and the
+    ''' file is closed.
     ''' </summary>
     Private Sub GeraArqPdf(ByVal QualArquivo As String)
 
         GridViewToListaDeMemorias()
+
+        Dim fs As FileStream = Nothing
 
         Try
 
@@ -1457,8 +1477,6 @@ Public Class FormMain
             Dim font_t19 As Font
             Dim font_t20 As Font
             Dim font_t21 As Font
-
-            Dim fs As FileStream
 
             ' we create a writer that listens to the document and directs a PDF-stream to a file
             Dim TitleFiel As String
@@ -1646,6 +1664,7 @@ Public Class FormMain
             End If
 
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
             MsgBox("An error was Generated when Creating the PDF File. " & vbCrLf & vbCrLf & ex.Message, 48 + 0, "Error")
 
         End Try

@@ -33,6 +33,13 @@ Public Class FileTests
         Assert.Equal("A♂B", GridText(f, 0, 2))
         Assert.Equal(3, f.DataGridMemories.CurrentCell.RowIndex)
         Quit(f)
+
+        ' Lines past the grid's 999 rows are left out.
+        Dim big = Path.Combine(Dir, "big.rx")
+        File.WriteAllLines(big, Enumerable.Range(1, 1000).Select(Function(i) Line(CStr(i).PadLeft(3, "0"c), "145.0000", "")))
+        f = StartMain(big)
+        Assert.Equal("999", GridText(f, 998, 0))
+        Quit(f)
     End Sub
 
     <Fact>
