@@ -1259,8 +1259,8 @@ Public Class FormMain
 
     ''' <summary>
     ''' Returns every line as read, or Nothing when the file is missing or cannot be read, after a
-    ''' read error is shown; an empty file gives an empty list. FileShare.ReadWrite lets the file be read while another program
-    ''' has it open. Lines are validated later, in the grid round trip.
+    ''' read error is shown; an empty file gives an empty list. FileShare.ReadWrite lets the file be
+    ''' read while another program has it open. Lines are validated later, in the grid round trip.
     ''' </summary>
     Private Function FileToArrayList(ByVal QualArquivo As String) As ArrayList
 
