@@ -265,9 +265,7 @@ Public Class FrmProg
 
         For i = 0 To MY_TEXT_SIZE - 1
             c = SerialTextBuf(i)
-            ' CHANNEL_DATA_N_BYTES is 31, the same value as FEMALE_SYMBOL (&H1F), so byte 31 shows
-            ' as ♀ and byte 30 as ♂.
-            If c = CHANNEL_DATA_N_BYTES Then
+            If c = FEMALE_SYMBOL Then
                 S += "♀"
             ElseIf c = MALE_SYMBOL Then
                 S += "♂"
@@ -293,7 +291,7 @@ Public Class FrmProg
         For i = 0 To MY_TEXT_SIZE - 1
             c = strIn.Substring(i, 1)
             If c = "♀" Then
-                SerialTextBuf(i) = CHANNEL_DATA_N_BYTES
+                SerialTextBuf(i) = FEMALE_SYMBOL
             ElseIf c = "♂" Then
                 SerialTextBuf(i) = MALE_SYMBOL
             Else
@@ -844,7 +842,7 @@ Public Class FrmProg
 
     Private Sub PutByteSerial(ByVal b As Byte)
         Dim buf(1) As Byte
-        buf(0) = CByte(b)
+        buf(0) = b
 
         MyComPort.Write(buf, 0, 1)
         Return
