@@ -20,11 +20,11 @@ Public Class FrmMakeList
     Private Sub FrmMakeList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         FreqInic = My.Settings.FreqInic
         ' 1455000 is shown as "145.5000".
-        strFreqInic = CStr(FreqInic \ 10000).ToString & "." & CStr(FreqInic Mod 10000).ToString.PadLeft(4, "0")
+        strFreqInic = CStr(FreqInic \ 10000) & "." & CStr(FreqInic Mod 10000).PadLeft(4, "0")
         TxtFinic.Text = strFreqInic
 
         NumCanais = My.Settings.NumCanais
-        strNumCanais = CStr(NumCanais).ToString
+        strNumCanais = CStr(NumCanais)
         TxtNumCanais.Text = strNumCanais
 
         Passo = My.Settings.Passo
@@ -76,11 +76,9 @@ Public Class FrmMakeList
         ' raw textbox text.
         LastFreq = FreqInic + (NumCanais - 1) * Passo
         If LastFreq > FREQ_MAX Then
-            strLastFreq = CStr(LastFreq \ 10000).ToString & "." & CStr(LastFreq Mod 10000).ToString.PadLeft(4, "0")
-            ' This yields "999.9999", the text form of FREQ_MAX.
-            strMaxFreq = CStr(NUM_CANAIS \ 1).ToString & "." & CStr(9999 \ 1).ToString.PadLeft(4, "0")
+            strLastFreq = CStr(LastFreq \ 10000) & "." & CStr(LastFreq Mod 10000).PadLeft(4, "0")
+            strMaxFreq = CStr(FREQ_MAX \ 10000) & "." & CStr(FREQ_MAX Mod 10000).PadLeft(4, "0")
 
-            Msg = ""
             Msg = "The Last Frequency: " & strLastFreq & "MHz will be greater " & vbNewLine & "than the Maximum Frequency: " & strMaxFreq & "MHz!" & vbNewLine & vbNewLine _
                 & "Please decrease the Number of Channels " & vbNewLine & "or use a smaller Step."
 
@@ -89,7 +87,6 @@ Public Class FrmMakeList
         End If
 
         If ListaDeMemorias.Count > 0 Then
-            Msg = ""
             Msg = "The contents of the current channel list will " & vbNewLine & "be lost if it has not been previously saved." & vbNewLine & vbNewLine _
                 & "Continue to create a new list?"
             ' Answering No keeps the dialog open and leaves the list untouched.
@@ -113,7 +110,7 @@ Public Class FrmMakeList
         ListaDeMemorias = New ArrayList
         Dim strMemoria, strTexto As String
         Dim CanalInt, FreqRxInt As Integer
-        Dim Canal, FreqRx, Branco, Texto As String
+        Dim Canal, FreqRx, Simbolo, Texto As String
         Dim NumCodigo As Integer
 
         If NumCanais = 0 Then
@@ -126,21 +123,19 @@ Public Class FrmMakeList
         For CanalInt = 0 To (NumCanais - 1)
             Canal = CStr(CanalInt + 1).PadLeft(3, "0")
             FreqRxInt = FreqInic + CanalInt * Passo
-            FreqRx = CStr(FreqRxInt \ 10000).ToString & "." & CStr(FreqRxInt Mod 10000).ToString.PadLeft(4, "0")
-
-            Texto = "" : Branco = ""      ''<--- Cleaning the variables ''
+            FreqRx = CStr(FreqRxInt \ 10000) & "." & CStr(FreqRxInt Mod 10000).PadLeft(4, "0")
 
             ' Odd channels open a new pair and even ones share its number: channels 1 and 2 get
             ' ♂001 and ♀001, and channels 3 and 4 get ♂002 and ♀002.
             If ((CanalInt + 1) Mod 2) = 0 Then
-                Branco = "♀"
+                Simbolo = "♀"
             Else
-                Branco = "♂"
+                Simbolo = "♂"
                 NumCodigo = NumCodigo + 1
             End If
 
             If FlgAddText = True Then
-                Texto = Branco & NumCodigo.ToString.PadLeft(3, "0") & " C" & (CanalInt + 1).ToString.PadLeft(3, "0") & ":" & FreqRx & "MHz"
+                Texto = Simbolo & NumCodigo.ToString.PadLeft(3, "0") & " C" & (CanalInt + 1).ToString.PadLeft(3, "0") & ":" & FreqRx & "MHz"
                 ' With a three-digit MHz part the label is exactly 21 characters, so padding adds
                 ' nothing. PadRight never shortens a longer label.
                 Texto = Texto.PadRight(MY_TEXT_SIZE, " ")
@@ -186,9 +181,9 @@ Public Class FrmMakeList
     Private Function GetStrPasso(ByVal p As Integer) As String
         ' 120 is shown as "12" and 125 as "12.5".
         If (p Mod 10) = 0 Then    ' <-- Para leitura dos valores de Step de 10 em 10 KHz
-            Return (CInt(p \ 10)).ToString
+            Return (p \ 10).ToString
         Else
-            Return CInt(p \ 10).ToString & "." & CInt(p Mod 10).ToString
+            Return (p \ 10).ToString & "." & (p Mod 10).ToString
         End If
     End Function
 
@@ -223,8 +218,6 @@ Public Class FrmMakeList
     End Sub
 
     Private Sub SoNumeros_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtNumCanais.KeyPress
-        Dim textBx As TextBox
-        textBx = DirectCast(sender, TextBox)
         e.Handled = True
         If Char.IsNumber(e.KeyChar) Then e.Handled = False
         If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Back) Then e.Handled = False
