@@ -753,10 +753,6 @@ Public Class FormMain
         'Util para controlar os Canal KeyPress events
         If DataGridMemories.CurrentCell.ColumnIndex = 0 Then
 
-            Dim t As TextBox
-
-            t = CType(sender, TextBox)
-
             e.Handled = True
 
             If Char.IsNumber(e.KeyChar) Then
@@ -765,7 +761,7 @@ Public Class FormMain
 
             End If
 
-            If e.KeyChar = ChrW(8) Then 'Back Space
+            If e.KeyChar = ChrW(Keys.Back) Then
                 e.Handled = False
             End If
 
@@ -797,7 +793,7 @@ Public Class FormMain
 
             End If
 
-            If e.KeyChar = ChrW(8) Then 'Back Space
+            If e.KeyChar = ChrW(Keys.Back) Then
                 e.Handled = False
             End If
 
@@ -824,7 +820,7 @@ Public Class FormMain
                 e.Handled = False
             End If
 
-            If e.KeyChar = ChrW(8) Then 'Back Space
+            If e.KeyChar = ChrW(Keys.Back) Then
                 e.Handled = False
             End If
 
@@ -849,7 +845,7 @@ Public Class FormMain
             str = t.Text
 
             ' Val is checked first so CInt cannot overflow.
-            If IsNumeric(str) AndAlso Val(str) < 2147483647 Then
+            If IsNumeric(str) AndAlso Val(str) < Integer.MaxValue Then
 
                 str = str.PadLeft(3, "0")
 
@@ -913,7 +909,7 @@ Public Class FormMain
                 str = str.PadRight(7, "0")
 
                 ' The Val check keeps CInt from overflowing on a long digit string.
-                If Val(str) < 2147483647 Then
+                If Val(str) < Integer.MaxValue Then
 
                     Dim iFreq As Integer = CInt(str)
 
@@ -1111,7 +1107,6 @@ Public Class FormMain
 
             Dim RowIndex As Integer
             Dim oRow As DataGridViewRow
-            Dim CanalIndex As Integer
             Dim FreqStr As String
             Dim CommentStr As String
             Dim TextStr As String
@@ -1137,7 +1132,6 @@ Public Class FormMain
                     FreqStr = oRow.Cells(1).Value.ToString
                     TextStr = oRow.Cells(2).Value.ToString.PadRight(MY_TEXT_SIZE, " ")
                     CommentStr = oRow.Cells(3).Value.ToString().PadRight(128, " ")
-                    CanalIndex = oRow.Index
 
                     'Checagem em relacao a classificao estabelecida
                     If Not String.IsNullOrEmpty(CanalIndexStr) AndAlso Not String.IsNullOrEmpty(FreqStr) Then
@@ -1288,7 +1282,7 @@ Public Class FormMain
 
             Catch exx As Exception
 
-                MsgBox("An error was Generated when Reading the Data File. " & vbCrLf & vbCrLf & exx.Message, 48 + 0, "Error")
+                MsgBox("An error was Generated when Reading the Data File. " & vbCrLf & vbCrLf & exx.Message, MsgBoxStyle.Exclamation, "Error")
                 Lista = Nothing
 
             End Try
@@ -1479,9 +1473,9 @@ Public Class FormMain
             Dim font_t21 As Font
 
             ' we create a writer that listens to the document and directs a PDF-stream to a file
-            Dim TitleFiel As String
+            Dim TitleFile As String
 
-            TitleFiel = Path.GetFileName(QualArquivo)
+            TitleFile = Path.GetFileName(QualArquivo)
 
             fs = New FileStream(QualArquivo, FileMode.Create)
 
@@ -1507,8 +1501,7 @@ Public Class FormMain
             font_t15 = FontePdf(FontFile, 8, ESTILO_NORMAL, Drawing.Color.FromArgb(0, 60, 120))
             font_t19 = FontePdf(FontFile, 9, ESTILO_NORMAL, Drawing.Color.FromArgb(0, 60, 120))
             font_t5 = FontePdf(FontFile, 10, ESTILO_NORMAL, Drawing.Color.FromArgb(0, 60, 120))
-            ' Style 5 is ESTILO_BOLD plus ESTILO_SUBLINHADO (1 + 4).
-            font_t4 = FontePdf(FontFile, 12, 5)
+            font_t4 = FontePdf(FontFile, 12, ESTILO_BOLD + ESTILO_SUBLINHADO)
 
             font_t1 = FontePdf(FontFile, 10, ESTILO_BOLD, Drawing.Color.FromArgb(0, 60, 120))
             font_t18 = FontePdf(FontFile, 8, ESTILO_BOLD, Drawing.Color.FromArgb(0, 60, 120))
@@ -1568,7 +1561,7 @@ Public Class FormMain
 
             Par1 = New Paragraph(New Phrase("R-5000 Receiver Programming Interface", font_t5))
             Par1.Add(New Chunk(linebreak))
-            Par1.Add(New Phrase(TitleFiel, font_t5))
+            Par1.Add(New Phrase(TitleFile, font_t5))
 
             cell = New PdfPCell(Par1)
             cell.BorderColor = New iTextSharp.text.BaseColor(System.Drawing.Color.Transparent)
@@ -1659,13 +1652,13 @@ Public Class FormMain
 
             Else
 
-                MsgBox("The PDF File was not Created. " & vbCrLf & "Check if there are Permissions to the Destination Directory. ", 48 + 0, "Error")
+                MsgBox("The PDF File was not Created. " & vbCrLf & "Check if there are Permissions to the Destination Directory. ", MsgBoxStyle.Exclamation, "Error")
 
             End If
 
         Catch ex As Exception
             If fs IsNot Nothing Then fs.Close()
-            MsgBox("An error was Generated when Creating the PDF File. " & vbCrLf & vbCrLf & ex.Message, 48 + 0, "Error")
+            MsgBox("An error was Generated when Creating the PDF File. " & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Error")
 
         End Try
 
@@ -1774,7 +1767,7 @@ Public Class FormMain
 
         End If
 
-        If Not MsgBox("   Do You Want to Delete Frequencies Out of Range ?", 36, "Question") = vbYes Then
+        If Not MsgBox("   Do You Want to Delete Frequencies Out of Range ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Question") = vbYes Then
 
             Return False
 
@@ -1784,7 +1777,6 @@ Public Class FormMain
 
         Dim RowIndex As Integer
         Dim oRow As DataGridViewRow
-        Dim CanalIndex As Integer
         Dim FreqStr As String
         Dim CommentStr As String
         Dim TextStr As String
@@ -1810,7 +1802,6 @@ Public Class FormMain
 
                     TextStr = oRow.Cells(2).Value.ToString.PadRight(MY_TEXT_SIZE, " ")
                     CommentStr = oRow.Cells(3).Value.ToString().PadRight(128, " ")
-                    CanalIndex = oRow.Index
 
                     PureFreqStr = FreqStr.Replace(".", "")
 
@@ -1890,12 +1881,11 @@ Public Class FormMain
             Exit Sub
         End If
 
-        Select Case MsgBox("   Do You Want to Delete Selected Lines ?", 36, "Question")
+        Select Case MsgBox("   Do You Want to Delete Selected Lines ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Question")
             Case vbYes
                 Dim rr As Integer
                 Dim icol As Integer
                 Dim oRow As DataGridViewRow
-                Dim CanalIndex As Integer
                 Dim FreqStr As String
                 Dim CommentStr As String
                 Dim TextStr As String
@@ -1944,7 +1934,6 @@ Public Class FormMain
                             FreqStr = oRow.Cells(1).Value.ToString
                             TextStr = oRow.Cells(2).Value.ToString.PadRight(MY_TEXT_SIZE, " ")
                             CommentStr = oRow.Cells(3).Value.ToString().PadRight(128, " ")
-                            CanalIndex = oRow.Index
 
                             'Checagem em relacao a classificao estabelecida
                             If Not String.IsNullOrEmpty(CanalIndexStr) AndAlso Not String.IsNullOrEmpty(FreqStr) Then
@@ -1971,7 +1960,7 @@ Public Class FormMain
 
         DataGridMemories.EndEdit()
 
-        Select Case MsgBox("   Do You Want to Delete All Memories ?", 36, "Question")
+        Select Case MsgBox("   Do You Want to Delete All Memories ?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Question")
             Case vbYes
 
                 ListaDeMemorias = New ArrayList
@@ -2019,13 +2008,13 @@ Public Class FormMain
 
         DataGridMemories.EndEdit()
 
-        Dim sbMySettings As New FrmAbout
-        sbMySettings.StartPosition = FormStartPosition.CenterParent
-        sbMySettings.ShowDialog()
+        Dim frmAb As New FrmAbout
+        frmAb.StartPosition = FormStartPosition.CenterParent
+        frmAb.ShowDialog()
 
         ' FlgDoSomething toggles the Options button. The choice is saved, so it persists across
         ' restarts.
-        If sbMySettings.FlgDoSomething Then
+        If frmAb.FlgDoSomething Then
 
             CmdSettings.Visible = Not CmdSettings.Available
             SeparatorSettings.Visible = CmdSettings.Available
@@ -2035,7 +2024,7 @@ Public Class FormMain
 
         End If
 
-        sbMySettings.Dispose()
+        frmAb.Dispose()
 
     End Sub
 
