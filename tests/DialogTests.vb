@@ -39,6 +39,7 @@ Public Class DialogTests
         f.CmdCreateChannels.PerformClick()
         Assert.Equal({"145.0000", "10", "12.5|0", "True"}, shown)
         Assert.StartsWith("Error: The Last Frequency: 1011.4750MHz will be greater", Seen(3))
+        Assert.Contains("than the Maximum Frequency: 999.9999MHz!", Seen(3))
         Assert.Equal("010", GridText(f, 9, 0))
         Quit(f)
     End Sub
