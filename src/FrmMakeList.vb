@@ -1,6 +1,5 @@
 Public Class FrmMakeList
     Private Const MY_TEXT_SIZE As Integer = 21
-    Private Const NUM_CANAIS As Integer = 999
     Private Const FREQ_MIN As Integer = 1000000
     Private Const FREQ_MAX As Integer = 9999999
     Public FlgAtualizaGrid As Boolean = False
